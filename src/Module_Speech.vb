@@ -27,7 +27,7 @@ Module Module_Speech
             item.SubItems.Add(voice.VoiceInfo.Culture.ToString)
             item.SubItems.Add(voice.VoiceInfo.Gender.ToString)
             item.SubItems.Add(voice.VoiceInfo.Age.ToString)
-            item.SubItems.Add(voice.VoiceInfo.Id.ToString)
+            item.SubItems.Add(voice.VoiceInfo.Id)
             list.Items.Add(item)
         Next
 
